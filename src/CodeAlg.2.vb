@@ -1,0 +1,3 @@
+Partial Module CodeAlg
+
+End Module
