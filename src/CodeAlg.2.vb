@@ -1,3 +1,0 @@
-Partial Module CodeAlg
-
-End Module

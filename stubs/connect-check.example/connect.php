@@ -1,0 +1,1 @@
+<html><body>active!!</body></html>
