@@ -300,10 +300,9 @@ End Class
 ''' <summary>The useful objects: the registry, text functions, the message box, and others that the
 ''' program only creates.</summary>
 Public Class PoleznieObj
-    Public ReadOnly Name As String
-
+    ''' <summary>The name tells the useful objects apart only for the reader; all answer the same
+    ''' members.</summary>
     Public Sub New(name As String)
-        Me.Name = name
     End Sub
 
     Public ReadOnly Property Props As PoleznieObj

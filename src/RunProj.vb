@@ -24,14 +24,8 @@ End Class
 Public Class PropertysSobyt
     ''' <summary>The events whose handlers are running, the innermost on top.</summary>
     Public Shared ReadOnly Running As New Stack(Of PropertysSobyt)
-    Public ReadOnly Obj As Object
-    Public ReadOnly Args As EventArgs
-    Public ReadOnly Caption As String
 
     Public Sub New(obj As Object, e As EventArgs, Optional param As Object = Nothing, Optional caption As String = "")
-        Me.Obj = obj
-        Args = e
-        Me.Caption = caption
         Running.Push(Me)
     End Sub
 
