@@ -134,9 +134,9 @@ namespace InternetCheck
 
         public static IPAddress GetDefaultGateway()
         {
-            // Only the first adapter in the list is inspected, whatever its type or state, so the
-            // router box depends on adapter enumeration order.
-            var card = NetworkInterface.GetAllNetworkInterfaces().FirstOrDefault();
+            // The first adapter that is up and has a gateway is inspected, so a loopback, virtual or
+            // down adapter listed before it does not leave the router box empty.
+            var card = NetworkInterface.GetAllNetworkInterfaces().FirstOrDefault(n => n.OperationalStatus == OperationalStatus.Up && n.GetIPProperties().GatewayAddresses.Count > 0);
             // Null results reach Convert.ToString in Form1_Load, which turns them into an empty
             // string, so prcValidate marks the router box red.
             if (card == null) return null;
@@ -156,6 +156,7 @@ namespace InternetCheck
 
                 // The whole response body is shown as the WAN address as returned, without
                 // checking that it parses as an IP address.
+                using (client)
                 using (StreamReader sr = new StreamReader(client.OpenRead("http://ip-lookup.example/getip.php")))
                 {
                     str = sr.ReadToEnd();

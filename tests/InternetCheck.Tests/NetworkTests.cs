@@ -1,6 +1,7 @@
 using System;
 using System.Linq;
 using System.Net;
+using System.Net.NetworkInformation;
 using System.Windows.Forms;
 using InternetCheck;
 using Xunit;
@@ -65,6 +66,10 @@ public class NetworkTests
             Assert.True(popupDismissed);
             Assert.Equal("Settings for Computer - " + Environment.MachineName, Box(report, "lblHead"));
             Assert.Equal("127.0.0.1", Box(report, "txtWAN"));
+            // The router box shows a gateway of an adapter that is up, wherever that adapter is listed.
+            var gateways = NetworkInterface.GetAllNetworkInterfaces().Where(n => n.OperationalStatus == OperationalStatus.Up)
+                .SelectMany(n => n.GetIPProperties().GatewayAddresses).Select(g => g.Address.ToString()).ToList();
+            if (gateways.Count > 0) Assert.Contains(Box(report, "txtRouter"), gateways);
             foreach (string name in new[] { "txtLAN", "txtWAN", "txtRouter", "txtDNS" })
                 Assert.Equal(Box(report, name) == "", report.Controls[name].BackColor == System.Drawing.Color.Red);
             Assert.Equal("Start Checker - GetWAN\r\nStart GetDefaultGateWay\r\nStart GetDNS\r\nEnd Checker\r\n".Replace("\r\n", Environment.NewLine), Box(report, "txtMsg"));
