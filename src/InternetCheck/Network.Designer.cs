@@ -227,7 +227,7 @@ namespace InternetCheck
             this.Controls.Add(this.txtLAN);
             this.Name = "Network";
             this.Text = "IXTEVIK - Internet Checker";
-            this.Load += new System.EventHandler(this.Form1_Load);
+            this.Load += new System.EventHandler(this.Network_Load);
             ((System.ComponentModel.ISupportInitialize)(this.pictureBox1)).EndInit();
             this.ResumeLayout(false);
             this.PerformLayout();

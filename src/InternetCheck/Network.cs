@@ -22,7 +22,7 @@ namespace InternetCheck
         /// dismissed, so the form appears only when the web lookup for the WAN address has finished
         /// or failed.
         /// </summary>
-        private void Form1_Load(object sender, EventArgs e)
+        private void Network_Load(object sender, EventArgs e)
         {
             try
             {
@@ -137,7 +137,7 @@ namespace InternetCheck
             // The first adapter that is up and has a gateway is inspected, so a loopback, virtual or
             // down adapter listed before it does not leave the router box empty.
             var card = NetworkInterface.GetAllNetworkInterfaces().FirstOrDefault(n => n.OperationalStatus == OperationalStatus.Up && n.GetIPProperties().GatewayAddresses.Count > 0);
-            // Null results reach Convert.ToString in Form1_Load, which turns them into an empty
+            // Null results reach Convert.ToString in Network_Load, which turns them into an empty
             // string, so prcValidate marks the router box red.
             if (card == null) return null;
 
