@@ -183,8 +183,6 @@ namespace InternetCheck
         public String DisplayDnsAddresses()
         {
             String DnsAddresses;
-            int ip;
-            Boolean IsNumeric;
 
             try
             {
@@ -206,9 +204,7 @@ namespace InternetCheck
                             // Only addresses whose text starts with a digit are kept. IPv4
                             // addresses always do; IPv6 addresses starting with a letter, such as
                             // fec0:, are dropped.
-                            IsNumeric = int.TryParse(address.ToString().Substring(0, 1), out ip);
-
-                            if (IsNumeric == true)
+                            if (int.TryParse(address.ToString().Substring(0, 1), out _))
                             {
                                 // Addresses are joined with new lines for the multiline DNS box,
                                 // with no leading break before the first. The same server listed
@@ -330,7 +326,7 @@ namespace InternetCheck
         private void lblDNS_DoubleClick(object sender, EventArgs e)
         {
             // Toggles the diagnostic log that collects the progress lines and exception messages.
-            txtMsg.Visible = (txtMsg.Visible ? false : true);
+            txtMsg.Visible = !txtMsg.Visible;
 
         }
     }
