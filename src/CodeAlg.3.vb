@@ -153,8 +153,8 @@ Partial Module CodeAlg
         Dim Sobit As New PropertysSobyt(Окно10Надпись10.myobj, e, Nothing, "Создание")
 
         ' The two registry values are loaded once, when the label is created, before any click.
-        RunProj.GetObjFromUniqName("Окно1.фоне").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key(("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\auto"))
-        RunProj.GetObjFromUniqName("Окно1.сек").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key(("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\sec"))
+        RunProj.GetObjFromUniqName("Окно1.фоне").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\auto")
+        RunProj.GetObjFromUniqName("Окно1.сек").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\sec")
         Sobit.Zavershit()
     End Sub
     Public Sub Окно10Кнопка10_Click(sender As Object, e As System.EventArgs) Handles Окно10Кнопка10.Click

@@ -48,14 +48,10 @@ Private Sub Окно20Секундомер10_Tick(ByVal sender As Object, ByVal 
 
 	Dim Sobyt As New PropertysSobyt(Окно20Секундомер10.MyObj, e, , "Тикнул")
 
-Dim ПЕРЕМ_1_ = UCase( RunProj.GetObjFromUniqName("Окно1.Надпись2").Props.Text )
-
 	' Both sides go through UCase, so any letter case of the label text counts as a match.
-	If returnBoolean( ПЕРЕМ_1_ = UCase("ДА") ) Then
+	If returnBoolean( UCase( RunProj.GetObjFromUniqName("Окно1.Надпись2").Props.Text ) = UCase("ДА") ) Then
 
-Dim ПЕРЕМ_2_ = UCase( RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\update") )
-
-		If returnBoolean( ПЕРЕМ_2_ = UCase("Да") ) Then
+		If returnBoolean( UCase( RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\update") ) = UCase("Да") ) Then
 
 			RunProj.GetObjFromUniqName("Окно2.Браузер1").Props.Url _
 = "http://update.example/IntCheVer.html"
