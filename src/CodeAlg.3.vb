@@ -115,51 +115,51 @@ Partial Module CodeAlg
         If RunProj.isINITIALIZATED Then Exit Sub
         ' Each handler opens a PropertysSobyt with its event caption and ends with Zavershit after
         ' its steps.
-        Dim Sobit As New PropertysSobyt(Окно10Окно10.MyObj, e, Nothing, "Изменились размеры")
+        Dim Sobyt As New PropertysSobyt(Окно10Окно10.MyObj, e, Nothing, "Изменились размеры")
         ' Any resize is forced back to 183 by 63.
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Width = 183
 
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Height = 63
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Окно10Окно10_Created(sender As Object, e As System.EventArgs) Handles Окно10Окно10.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Создание")
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Icon = "data\pic3.ico"
         ' The tray icon must exist for the double-click restore and the close-to-tray below to
         ' work.
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Showintray = "Да"
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Окно10_Doubleclicktray(sender As Object, e As System.EventArgs) Handles Окно10Окно10.DoubleClickTray
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Двойной клик по трею")
+        Dim Sobyt As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Двойной клик по трею")
 
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Maximizefromtray()
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Окно10_Formclosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Окно10Окно10.FormClosing
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Закрытие окна")
+        Dim Sobyt As New PropertysSobyt(Окно10Окно10.myobj, e, Nothing, "Закрытие окна")
 
         ' Closing sends the window to the tray; whether the close itself is cancelled is decided
         ' in FormClosingNado.
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Minimizetotray()
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Надпись10_Created(sender As Object, e As System.EventArgs) Handles Окно10Надпись10.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Надпись10.myobj, e, Nothing, "Создание")
+        Dim Sobyt As New PropertysSobyt(Окно10Надпись10.myobj, e, Nothing, "Создание")
 
         ' The two registry values are loaded once, when the label is created, before any click.
         RunProj.GetObjFromUniqName("Окно1.фоне").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\auto")
         RunProj.GetObjFromUniqName("Окно1.сек").Props.Value = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\sec")
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Кнопка10_Click(sender As Object, e As System.EventArgs) Handles Окно10Кнопка10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Кнопка10.myobj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Окно10Кнопка10.myobj, e, Nothing, "Клик")
 
         ' pic4 marks a check in progress; the timer replaces it with pic1 for yes or pic2 for no.
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Icon = "data\pic4.ico"
@@ -172,19 +172,19 @@ Partial Module CodeAlg
         ' The timer starts last, so no tick can run before the flag, label and Url are set.
         RunProj.GetObjFromUniqName("Окно1.Секундомер1").Props.Start()
 
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Рисунок10_Click(sender As Object, e As System.EventArgs) Handles Окно10Рисунок10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Рисунок10.myobj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Окно10Рисунок10.myobj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Окно2.Окно2").Props.Visible = "Да"
 
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Секундомер10_Tick(sender As Object, e As System.EventArgs) Handles Окно10Секундомер10.Tick
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Секундомер10.myobj, e, Nothing, "Тикнул")
+        Dim Sobyt As New PropertysSobyt(Окно10Секундомер10.myobj, e, Nothing, "Тикнул")
 
         ' Skipped until the button sets переменная to "1", so ticks before the first click leave
         ' the label and icon as they are.
@@ -201,18 +201,18 @@ Partial Module CodeAlg
                 RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Icon = "data\pic2.ico"
             End If
         End If
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 
 
     Public Sub Окно10Всплывающее_меню1_Пункт10_Click(sender As Object, e As System.EventArgs) Handles Окно10Всплывающее_меню1_Пункт10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim Sobit As New PropertysSobyt(Окно10Всплывающее_меню1_Пункт10.myobj, e, Nothing, "Клик")
+        Dim Sobyt As New PropertysSobyt(Окно10Всплывающее_меню1_Пункт10.myobj, e, Nothing, "Клик")
 
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Showintray = "Нет"
         End
-        Sobit.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 End Module

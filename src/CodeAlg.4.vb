@@ -4,7 +4,7 @@ Partial Module CodeAlg
         ' Every handler does nothing while isINITIALIZATED is set. Each one opens a PropertysSobyt
         ' first and calls Zavershit on it last, so new steps belong between the two.
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт10.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт10.MyObj, e, Nothing, "Создание")
 
 
         ' The comparison goes through UCase, so "да" or "ДА" in the registry also turns automatic
@@ -16,70 +16,70 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.рабочий").Props.Interval = RunProj.GetObjFromUniqName("_Полезные объекты._Реестр").Props.Key("HKEY_CURRENT_USER\Software\RalbeBex\InternetCheck\sec") & "000"
         End If
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     ''' <summary>
     ''' Each tick runs the same handler as clicking Кнопка1, with Nothing as the event arguments.
     ''' </summary>
     Public Sub Окно10рабочий0_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно10рабочий0.Tick
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно10рабочий0.MyObj, e, Nothing, "Тикнул")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно10рабочий0.MyObj, e, Nothing, "Тикнул")
 
 
         Окно10Кнопка10_Click(Окно10Кнопка10, Nothing)
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Всплывающее_меню1_Пункт20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно10Всплывающее_меню1_Пункт20.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт20.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт20.MyObj, e, Nothing, "Клик")
 
 
         Окно10Кнопка10_Click(Окно10Кнопка10, Nothing)
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Всплывающее_меню1_Пункт40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно10Всплывающее_меню1_Пункт40.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт40.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт40.MyObj, e, Nothing, "Клик")
 
 
         RunProj.GetObjFromUniqName("Окно1.Окно1").Props.Maximizefromtray()
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно10Всплывающее_меню1_Пункт40_Created(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно10Всплывающее_меню1_Пункт40.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт40.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно10Всплывающее_меню1_Пункт40.MyObj, e, Nothing, "Создание")
 
 
         Окно10Кнопка10_Click(Окно10Кнопка10, Nothing)
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Окно20Окно20_Sizechanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно20Окно20.SizeChanged
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Окно20.MyObj, e, Nothing, "Изменились размеры")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Окно20.MyObj, e, Nothing, "Изменились размеры")
 
 
         ' The settings window is held at 335 by 199 whenever its size changes.
         RunProj.GetObjFromUniqName("Окно2.Окно2").Props.Height = 199
         RunProj.GetObjFromUniqName("Окно2.Окно2").Props.Width = 335
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно20Окно20_Created(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно20Окно20.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Окно20.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Окно20.MyObj, e, Nothing, "Создание")
 
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Окно20Галочка10_Checkedchanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно20Галочка10.CheckedChanged
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Галочка10.MyObj, e, Nothing, "Изменение отметки")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Галочка10.MyObj, e, Nothing, "Изменение отметки")
 
 
         ' The interval list is editable only while automatic checking is ticked.
@@ -89,11 +89,11 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно2.Список1").Props.Enabled = "Нет"
         End If
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
     Public Sub Окно20Галочка10_Created(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно20Галочка10.Created
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Галочка10.MyObj, e, Nothing, "Создание")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Галочка10.MyObj, e, Nothing, "Создание")
 
 
         ' The initial state comes from Окно1.фоне. The checkbox and list are set together so they
@@ -106,12 +106,12 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно2.Галочка1").Props.Checked = "Нет"
         End If
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Окно20Браузер10_Documentcompleted(ByVal sender As System.Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles Окно20Браузер10.DocumentCompleted
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Браузер10.MyObj, e, Nothing, "Страница загрузилась")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Браузер10.MyObj, e, Nothing, "Страница загрузилась")
 
 
         ' The loaded page is only acted on while Память1 holds "1". Other page loads in this
@@ -129,12 +129,12 @@ Partial Module CodeAlg
             End If
         End If
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
     Public Sub Окно20Кнопка10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Окно20Кнопка10.Click
         If RunProj.isINITIALIZATED Then Exit Sub
-        Dim mypropsistobyt As PropertysSobyt = New PropertysSobyt(Окно20Кнопка10.MyObj, e, Nothing, "Клик")
+        Dim Sobyt As PropertysSobyt = New PropertysSobyt(Окно20Кнопка10.MyObj, e, Nothing, "Клик")
 
 
         ' The timer is stopped before the new settings are saved. It is restarted only when
@@ -157,7 +157,7 @@ Partial Module CodeAlg
             RunProj.GetObjFromUniqName("Окно1.рабочий").Props.Start()
         End If
 
-        mypropsistobyt.Zavershit()
+        Sobyt.Zavershit()
     End Sub
 
 
